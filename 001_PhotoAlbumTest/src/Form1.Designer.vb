@@ -46,7 +46,7 @@ Partial Public Class Form1
         Me.PhotoAlbum1.ForeColor = System.Drawing.Color.Yellow
         Me.PhotoAlbum1.ImageBackColor = System.Drawing.Color.Gray
         Me.PhotoAlbum1.ImageBorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.PhotoAlbum1.ImageSizeMode = PhotoAlbum.PhotoAlbum.ImageSizeModeEnum.Centered
+        Me.PhotoAlbum1.ImageSizeMode = PhotoAlbum.PhotoAlbum.ImageSizeModeEnum.CenterImage
         Me.PhotoAlbum1.InfoPageBackColor = System.Drawing.Color.WhiteSmoke
         Me.PhotoAlbum1.InfoPageFont = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold)
         Me.PhotoAlbum1.InfoPageForeColor = System.Drawing.Color.Blue

@@ -125,7 +125,7 @@ Partial Public Class Form1
         Me.PictureBoxCaption1.ForeColor = System.Drawing.Color.Red
         Me.PictureBoxCaption1.Image = Nothing
         Me.PictureBoxCaption1.ImageBorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.Center
+        Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.CenterImage
         Me.PictureBoxCaption1.ImageToolTip = ""
         Me.PictureBoxCaption1.Location = New System.Drawing.Point(8, 8)
         Me.PictureBoxCaption1.Name = "PictureBoxCaption1"

@@ -25,9 +25,9 @@ Partial Public Class Form1
         Select Case True
             Case Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.Normal
                 Me.rdNormal.Checked = True
-            Case Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.Center
+            Case Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.CenterImage
                 Me.rdCenter.Checked = True
-            Case Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.Stretch
+            Case Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.StretchImage
                 Me.rdStretch.Checked = True
         End Select
         ' Εμφάνιση διαστάσεων
@@ -67,9 +67,9 @@ Partial Public Class Form1
             Case "rdNormal"
                 Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.Normal
             Case "rdCenter"
-                Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.Center
+                Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.CenterImage
             Case "rdStretch"
-                Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.Stretch
+                Me.PictureBoxCaption1.ImageSizeMode = PictureBoxCaption.PictureBoxCaption.ImageSizeModeEnum.StretchImage
         End Select
     End Sub
 

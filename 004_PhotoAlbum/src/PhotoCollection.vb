@@ -15,7 +15,7 @@ Public Class PhotoCollection
     ''' still throws.
     ''' </summary>
     Default Public Property item(ByVal index As Integer) As _
-                                         PhotoAlbum.PhotoItem
+                                         PhotoItem
         Get
             If index >= 0 Then
                 Return DirectCast(Me.List(index), PhotoItem)
@@ -23,7 +23,7 @@ Public Class PhotoCollection
                 Return Nothing
             End If
         End Get
-        Set(ByVal Value As PhotoAlbum.PhotoItem)
+        Set(ByVal Value As PhotoItem)
             If index >= 0 Then
                 Me.List(index) = Value
             End If
@@ -35,7 +35,7 @@ Public Class PhotoCollection
     ''' write does nothing.
     ''' </summary>
     Default Public Property item(ByVal Caption As String) As _
-                                               PhotoAlbum.PhotoItem
+                                               PhotoItem
         Get
             Dim Pos As Object = Find(Caption)
             If Pos >= 0 Then
@@ -44,7 +44,7 @@ Public Class PhotoCollection
 
             Return Nothing
         End Get
-        Set(ByVal Value As PhotoAlbum.PhotoItem)
+        Set(ByVal Value As PhotoItem)
             Dim Pos As Object = Find(Caption)
             If Pos >= 0 Then
                 Me.item(Pos) = Value
@@ -80,7 +80,7 @@ Public Class PhotoCollection
         Return -1
     End Function
 
-    Public Function Add(ByVal newPhoto As PhotoAlbum.PhotoItem) As Boolean
+    Public Function Add(ByVal newPhoto As PhotoItem) As Boolean
         Try
             Me.List.Add(newPhoto)
             Return True
@@ -93,7 +93,7 @@ Public Class PhotoCollection
     ''' Position may run from 0 to Count. Outside that, Insert fails and False is returned.
     ''' </summary>
     Public Function Add(ByVal Position As Integer, _
-              ByVal newPhoto As PhotoAlbum.PhotoItem) As Boolean
+              ByVal newPhoto As PhotoItem) As Boolean
         Try
             Me.List.Insert(Position, newPhoto)
             Return True
@@ -107,7 +107,7 @@ Public Class PhotoCollection
     ''' PhotoItem keeps the default reference Equals, so only the very object added is removed, not
     ''' a copy of it.
     ''' </summary>
-    Public Function Remove(ByVal photo As PhotoAlbum.PhotoItem) _
+    Public Function Remove(ByVal photo As PhotoItem) _
               As Boolean
         Try
             Me.List.Remove(photo)
