@@ -69,6 +69,11 @@ Public Class Dialogs
         Return path
     End Function
 
+    ' Raises a control's protected event method, as the mouse would.
+    Public Shared Sub Raise(target As Control, method As String, e As EventArgs)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Dispose()
     End Sub

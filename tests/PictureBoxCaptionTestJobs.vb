@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' Jobs 9 to 14: the real 002 Form1 with its PictureBoxCaption, driven through its controls.
 Public Class PictureBoxCaptionTestJobs
     Implements IDisposable
@@ -87,10 +85,9 @@ Public Class PictureBoxCaptionTestJobs
 
     <Fact>
     Public Sub MouseOverTheImageWritesTheLabel()
-        Dim raise = Sub(name As String, e As EventArgs) GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(picBox, {e})
-        raise("OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
+        Dialogs.Raise(picBox, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
         Assert.Equal("Ωραία εικόνα", Dialogs.Find(Of Label)(form, "Label1").Text)
-        raise("OnMouseLeave", EventArgs.Empty)
+        Dialogs.Raise(picBox, "OnMouseLeave", EventArgs.Empty)
         Assert.Equal("", Dialogs.Find(Of Label)(form, "Label1").Text)
     End Sub
 

@@ -19,9 +19,8 @@ Partial Public Class Form1
         Dim i As Integer
         Dim numPhotos As Integer
 
-        ' ExecutablePath ends with the exe file name, so "\.." climbs out of it to the exe's
-        ' folder.
-        myPhotos = System.IO.Directory.GetFiles(Application.ExecutablePath & "\..\Images", "*.jpg")
+        ' The Images folder beside the exe.
+        myPhotos = System.IO.Directory.GetFiles(System.IO.Path.Combine(Application.StartupPath, "Images"), "*.jpg")
         numPhotos = myPhotos.GetLength(0)
         ' Clear first so that loading again replaces the album instead of appending to it.
         PhotoAlbum1.Photos.Clear()

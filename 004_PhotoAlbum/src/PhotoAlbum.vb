@@ -494,6 +494,7 @@ Public Class PhotoAlbum
 		If Not _isFirstLoad Then
 			CalculatePictureBoxes()
 			FormatPictureBoxes()
+			AddPicBoxHandlers()
 		End If
 
 		' Rebuilding leaves every box empty, so at run time the current page is reloaded. In the
