@@ -41,7 +41,7 @@ Public Class Dialogs
                 End If
                 box.Text = reply(1)
             End If
-            CType(all.First(Function(c) TypeOf c Is Button AndAlso c.Text = reply(0)), Button).PerformClick()
+            Button(dialog, reply(0)).PerformClick()
         Next
     End Sub
 
@@ -52,6 +52,10 @@ Public Class Dialogs
             all.AddRange(Controls(child))
         Next
         Return all
+    End Function
+
+    Public Shared Function Button(parent As Control, text As String) As Button
+        Return Controls(parent).OfType(Of Button).First(Function(b) b.Text = text)
     End Function
 
     Public Shared Function Find(Of T As Control)(parent As Control, name As String) As T

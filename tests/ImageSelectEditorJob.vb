@@ -19,7 +19,7 @@ Public Class ImageSelectEditorJob
 
     Public Function ShowDialog(dialog As Form) As DialogResult Implements IWindowsFormsEditorService.ShowDialog
         dialog.Show()
-        Dim button As Button = Dialogs.Controls(dialog).OfType(Of Button).First(Function(b) b.Text = _button)
+        Dim button As Button = Dialogs.Button(dialog, _button)
         button.PerformClick()
         Return button.DialogResult
     End Function

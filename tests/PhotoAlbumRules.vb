@@ -35,20 +35,21 @@ Public Class PhotoAlbumRules
     <Fact>
     Public Sub PageCountsAtTwoRowsOfThree()
         Using album As New PhotoAlbum.PhotoAlbum
+            Dim add = Sub(count As Integer)
+                          For i As Integer = 1 To count
+                              album.Photos.Add(New PhotoItem())
+                          Next
+                      End Sub
             Assert.Equal(1, album.NbrOfPages)
             Assert.Equal(0, album.NbrOfPhotosInPage(1))
-            For i As Integer = 1 To 6
-                album.Photos.Add(New PhotoItem())
-            Next
+            add(6)
             Assert.Equal(1, album.NbrOfPages)
             Assert.Equal(6, album.NbrOfPhotosInPage(1))
             Assert.Equal(0, album.NbrOfPhotosInPage(2))
-            album.Photos.Add(New PhotoItem())
+            add(1)
             Assert.Equal(2, album.NbrOfPages)
             Assert.Equal(1, album.NbrOfPhotosInPage(2))
-            For i As Integer = 1 To 6
-                album.Photos.Add(New PhotoItem())
-            Next
+            add(6)
             Assert.Equal(3, album.NbrOfPages)
             Assert.Equal(6, album.NbrOfPhotosInPage(2))
             Assert.Equal(1, album.NbrOfPhotosInPage(3))
