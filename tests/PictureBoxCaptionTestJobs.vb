@@ -81,6 +81,14 @@ Public Class PictureBoxCaptionTestJobs
         Assert.Equal(Color.Black.ToArgb(), Pixel(5, picBox.Height - 5).ToArgb())
         Click("rdCenter")
         Assert.Equal(Color.Black.ToArgb(), Pixel(5, 5).ToArgb())
+        ' Without the caption the picture is taller than wide: a wide and a square image keep
+        ' their ratio, the full width and their own height, centred.
+        Click("btnCaptionOnOff")
+        Dim top As Integer = (picBox.Height - picBox.Width \ 2) \ 2
+        Assert.Equal(Color.Black.ToArgb(), Pixel(5, top - 3).ToArgb())
+        Assert.True(Pixel(5, top + 3).R > 200)
+        box.Image = Image.FromFile(Dialogs.Jpeg("square.jpg", 20, 20))
+        Assert.Equal(Color.Black.ToArgb(), Pixel(5, 2).ToArgb())
     End Sub
 
     <Fact>

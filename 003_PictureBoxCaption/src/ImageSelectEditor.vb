@@ -13,15 +13,16 @@ Public Class ImageSelectEditor
 	Public Overloads Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As System.IServiceProvider, ByVal value As Object) As Object
 		Try
 			Dim levelEditorService As IWindowsFormsEditorService = CType(provider.GetService(GetType(System.Windows.Forms.Design.IWindowsFormsEditorService)), IWindowsFormsEditorService)
-			Dim MyEditor As New frmSelectImageEditor
-			levelEditorService.ShowDialog(MyEditor)
-			' False means cancel, no file chosen or a failed load, and the original value is
-			' returned.
-			If MyEditor.IsSelectedNewImage = True Then
-				Return MyEditor.ImageSelected
-			Else
-				Return value
-			End If
+			Using MyEditor As New frmSelectImageEditor
+				levelEditorService.ShowDialog(MyEditor)
+				' False means cancel, no file chosen or a failed load, and the original value is
+				' returned.
+				If MyEditor.IsSelectedNewImage = True Then
+					Return MyEditor.ImageSelected
+				Else
+					Return value
+				End If
+			End Using
 		Catch ex As Exception
 			MsgBox(ex.ToString)
 		End Try

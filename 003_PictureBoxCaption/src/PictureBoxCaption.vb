@@ -31,6 +31,8 @@ Public Class PictureBoxCaption
             Return _Image
         End Get
         Set(ByVal newImage As System.Drawing.Image)
+            ' The previous copy belongs to the control alone, so it is disposed once replaced.
+            Dim oldImage As System.Drawing.Image = _Image
             Try
                 ' Cleared first, so if the copy fails the control is left with no image and
                 ' OnImageChanged is not raised.
@@ -48,6 +50,7 @@ Public Class PictureBoxCaption
             Catch
                 MsgBox("Δεν μπορώ να διαβάσω την εικόνα.", MsgBoxStyle.Exclamation, "Σφάλμα bitmap")
             End Try
+            If Not oldImage Is Nothing Then oldImage.Dispose()
         End Set
     End Property
 
@@ -219,6 +222,9 @@ Public Class PictureBoxCaption
             Return _VisibleControl
         End Get
         Set(ByVal Value As Boolean)
+            ' The back colour is saved and restored only when the visibility really changes, so
+            ' a repeated value, as Load applies, keeps the colour the host has set.
+            Dim wasVisible As Boolean = _VisibleControl
             ' Set before the branches, because the CaptionVisible setter exits while this is
             ' False.
             _VisibleControl = Value
@@ -226,14 +232,14 @@ Public Class PictureBoxCaption
                 Me.picBox.Visible = True
                 ' Restores the caption state saved when the control was hidden.
                 CaptionVisible = _CaptionVisible2
-                Me.BackColor = _BackColorControl
+                If Not wasVisible Then Me.BackColor = _BackColorControl
             Else
                 Me.picBox.Visible = False
                 ' Saves the caption state and the back colour before hiding, so they can be
                 ' restored later.
                 _CaptionVisible2 = _CaptionVisible
                 Me.Caption.Visible = False
-                _BackColorControl = Me.BackColor
+                If wasVisible Then _BackColorControl = Me.BackColor
                 Me.BackColor = _BackColorInvisible
             End If
         End Set
@@ -412,10 +418,11 @@ Public Class PictureBoxCaption
     End Sub
 
     ''' <summary>
-    ''' Computes where the image is drawn inside picBox. The longer side of the image fills the
-    ''' matching side of the box, and the other side is the image ratio times the other box
-    ''' side. Example: image 400x200 in a 160x120 box gives width 160, height 200/400*120 = 60;
-    ''' CenterImage then puts it at y = (120-60)/2 = 30. A square image takes the Else branch.
+    ''' Computes where the image is drawn inside picBox. The image keeps its ratio: the side that
+    ''' is longer in proportion to the box fills the matching side of the box, and the other side
+    ''' is the image ratio times that drawn side. Example: image 400x200 in a 160x120 box gives
+    ''' width 160, height 200/400*160 = 80; CenterImage then puts it at y = (120-80)/2 = 20. A
+    ''' square image in a box wider than tall takes the Else branch.
     ''' </summary>
     Private Function GetImageRect(ByVal pe As System.Windows.Forms.PaintEventArgs) As Rectangle
         Dim x, y As Integer
@@ -424,10 +431,10 @@ Public Class PictureBoxCaption
         Dim Itop As Integer = 0
         Dim Iwidth As Integer = picBox.Width
         Dim Iheight As Integer = picBox.Height
-        If _Image.Width > _Image.Height Then
+        If _Image.Width / _Image.Height > Iwidth / Iheight Then
             _rectImage.Width = Iwidth
             ' CType from Double to Integer rounds half to even, so 2.5 becomes 2.
-            _rectImage.Height = CType(_Image.Height / _Image.Width * Iheight, Integer)
+            _rectImage.Height = CType(_Image.Height / _Image.Width * Iwidth, Integer)
 
             Select Case _ImageSizeMode
                 Case ImageSizeModeEnum.Normal
@@ -446,9 +453,9 @@ Public Class PictureBoxCaption
             End Select
         Else
             _rectImage.Height = Iheight
-            ' Example: image 200x400 in a 160x120 box gives height 120, width 200/400*160 =
-            ' 80; CenterImage then puts it at x = (160-80)/2 = 40.
-            _rectImage.Width = CType(_Image.Width / _Image.Height * Iwidth, Integer)
+            ' Example: image 200x400 in a 160x120 box gives height 120, width 200/400*120 =
+            ' 60; CenterImage then puts it at x = (160-60)/2 = 50.
+            _rectImage.Width = CType(_Image.Width / _Image.Height * Iheight, Integer)
 
             Select Case _ImageSizeMode
                 Case ImageSizeModeEnum.Normal

@@ -35,8 +35,8 @@ Public Class frmSelectImageEditor
 	End Sub
 
 	Private Sub btnSelectImage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelectImage.Click
+		Dim fd As New System.Windows.Forms.OpenFileDialog
 		Try
-			Dim fd As New System.Windows.Forms.OpenFileDialog
 			fd.Filter = "Bitmap *.bmp|*.bmp|JPEG *.jpg|*.jpg|GIF *.gif|*.gif|PNG *.png|*.png"
 			fd.FilterIndex = 2
 			fd.ShowDialog()
@@ -45,17 +45,19 @@ Public Class frmSelectImageEditor
 			If fd.FileName.Length > 0 Then
 				Me._ImageSelected = Nothing
 				' A load failure jumps to the Catch, which leaves the flag False.
-				Me._ImageSelected = New System.Drawing.Bitmap(System.Drawing.Image.FromFile(fd.FileName))
+				Using loaded As System.Drawing.Image = System.Drawing.Image.FromFile(fd.FileName)
+					Me._ImageSelected = New System.Drawing.Bitmap(loaded)
+				End Using
 				Me._IsSelectedNewImage = True
 			Else
 				Me._IsSelectedNewImage = False
 			End If
-			fd.Dispose()
 		Catch
 			MsgBox("Πρόβλημα στο άνοιγμα του αρχείου εικόνας", MsgBoxStyle.Exclamation, "Επιλογή εικόνας")
 			Me._IsSelectedNewImage = False
 		Finally
-			' Closes the form on every path, including a failed load.
+			' Closes the form and disposes the file dialog on every path, including a failed load.
+			fd.Dispose()
 			Me.Close()
 		End Try
 
