@@ -74,6 +74,12 @@ Public Class PhotoAlbumRules
             Dialogs.Raise(Dialogs.Find(Of PictureBox)(secondBox, "picBox"), "OnClick", EventArgs.Empty)
             Assert.Equal("p8", clicked(0).Caption)
             Assert.Null(clicked(1))
+            ' A new number of rows rebuilds the boxes, and they still report their clicks.
+            album.RowsPerPage = 1
+            Dim firstBox As Control = Dialogs.Find(Of Panel)(album, "PanelPicBoxes").Controls(0)
+            Dialogs.Raise(Dialogs.Find(Of PictureBox)(firstBox, "picBox"), "OnClick", EventArgs.Empty)
+            Assert.Equal(3, clicked.Count)
+            Assert.Equal("p7", clicked(2).Caption)
         End Using
     End Sub
 End Class

@@ -113,6 +113,7 @@ Public Class PhotoAlbum
 				' reloaded here.
 				CalculatePictureBoxes()
 				FormatPictureBoxes()
+				AddPicBoxHandlers()
 			End If
 		End Set
 	End Property
@@ -133,6 +134,7 @@ Public Class PhotoAlbum
 				_ColumnsPerPage = Value
 				CalculatePictureBoxes()
 				FormatPictureBoxes()
+				AddPicBoxHandlers()
 			End If
 		End Set
 	End Property
@@ -149,10 +151,11 @@ Public Class PhotoAlbum
 		Set(ByVal Value As Single)
 			If Value <= 0 Then Exit Property
 			If Value <> _SpaceWidth Then
-				If _SpaceWidth < PanelPicBoxes.Width Then
+				If Value < PanelPicBoxes.Width Then
 					_SpaceWidth = Value
 					CalculatePictureBoxes()
 					FormatPictureBoxes()
+					AddPicBoxHandlers()
 				End If
 			End If
 		End Set
@@ -169,10 +172,11 @@ Public Class PhotoAlbum
 		Set(ByVal Value As Single)
 			If Value <= 0 Then Exit Property
 			If Value <> _SpaceHeight Then
-				If _SpaceHeight < PanelPicBoxes.Height Then
+				If Value < PanelPicBoxes.Height Then
 					_SpaceHeight = Value
 					CalculatePictureBoxes()
 					FormatPictureBoxes()
+					AddPicBoxHandlers()
 				End If
 			End If
 		End Set
@@ -544,7 +548,10 @@ Public Class PhotoAlbum
 					With picbox
 						Try
 							If tempPhoto.ImagePath.Length > 0 Then
-								.Image = Image.FromFile(tempPhoto.ImagePath)
+								' The box keeps its own copy, so the loaded file is released at once.
+								Using loaded As Image = Image.FromFile(tempPhoto.ImagePath)
+									.Image = loaded
+								End Using
 							End If
 						Catch
 							' A file that cannot be loaded leaves the box without an image, but
@@ -622,7 +629,7 @@ Public Class PhotoAlbum
         			System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
 					strFileAlbum = .FileName.Trim
-					Dim swriter As New IO.StreamWriter(strFileAlbum)
+					Using swriter As New IO.StreamWriter(strFileAlbum)
 					With swriter
 						.WriteLine(EmptyLineString & "Μην πειράξετε τις γραμμές με τον χαρακτήρα " & EmptyLineString)
 						.WriteLine(EmptyLineString & "----------------------------------------------")
@@ -642,9 +649,11 @@ Public Class PhotoAlbum
 						swriter.Close()
 						MsgBox("Το αρχείο " & IO.Path.GetFileName(strFileAlbum) & " δημιουργήθηκε.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Αποθήκευση album")
 					End With
+					End Using
 
         		Catch ex As Exception
         			MsgBox("Δεν μπορώ να αποθηκεύσω το album.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Αποθήκευση album")
+        			openFileDialog1.Dispose()
         			Return False
         		Finally
         			System.Windows.Forms.Cursor.Current = Cursors.Default
@@ -798,9 +807,9 @@ Public Class PhotoAlbum
 			.CaptionTextAlign = _CaptionTextAlign
 			.CaptionHeight = _CaptionHeight
 			.ForeColor = MyBase.ForeColor
-			' Each box gets its own Font built from the control's font, so a later change to the
-			' control's font reaches the boxes only on the next format pass.
-			.Font = New Font(MyBase.Font.FontFamily, MyBase.Font.Size, MyBase.Font.Style)
+			' Each box takes the control's own Font object, so no new Font is made on each pass, and
+			' a later change to the control's font reaches the boxes only on the next format pass.
+			.Font = MyBase.Font
 			.CaptionVisible = _CaptionVisible
 		End With
 	End Sub
@@ -874,12 +883,12 @@ Public Class PhotoAlbum
 		For i = 0 To (ctrlcount-1)
 			picbox = PanelPicBoxes.Controls.Item(i)
 
-			AddHandler picbox.OnImageChanged, AddressOf picboxImageChanged
-			AddHandler picbox.OnImageMouseMove, AddressOf picboxMouseMove
+			RemoveHandler picbox.OnImageChanged, AddressOf picboxImageChanged
+			RemoveHandler picbox.OnImageMouseMove, AddressOf picboxMouseMove
 			RemoveHandler picbox.OnImageMouseClick, AddressOf picboxClick
 			RemoveHandler picbox.OnImageMouseDoubleClick, AddressOf picboxDoubleClick
 			RemoveHandler picbox.OnImageMouseEnter, AddressOf picboxEnter
-			AddHandler picbox.OnImageMouseHover, AddressOf picboxMouseHover
+			RemoveHandler picbox.OnImageMouseHover, AddressOf picboxMouseHover
 			RemoveHandler picbox.OnImageMouseLeave, AddressOf picboxLeave
 		Next
 	End Sub
