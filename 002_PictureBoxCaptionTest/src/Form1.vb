@@ -50,14 +50,21 @@ Partial Public Class Form1
         ' The dialog result is ignored. A cancelled fresh dialog leaves FileName empty, and the
         ' length test catches that.
         ofd.ShowDialog()
-        If ofd.FileName.Length > 0 Then
-            ' GDI+ keeps the file locked while this image is alive.
-            Me.PictureBoxCaption1.Image = Image.FromFile(ofd.FileName)
-            Me.PictureBoxCaption1.CaptionText = System.IO.Path.GetFileName(ofd.FileName)
-            Me.PictureBoxCaption1.ImageToolTip = ofd.FileName
-            Me.ShowImageDimensions()
-        End If
-        ofd.Dispose()
+        Try
+            If ofd.FileName.Length > 0 Then
+                ' The control keeps its own copy, so the file is released at once.
+                Using loaded As Image = Image.FromFile(ofd.FileName)
+                    Me.PictureBoxCaption1.Image = loaded
+                End Using
+                Me.PictureBoxCaption1.CaptionText = System.IO.Path.GetFileName(ofd.FileName)
+                Me.PictureBoxCaption1.ImageToolTip = ofd.FileName
+                Me.ShowImageDimensions()
+            End If
+        Catch
+            MsgBox("Πρόβλημα στο άνοιγμα του αρχείου εικόνας", MsgBoxStyle.Exclamation, "Φόρτωση εικόνας")
+        Finally
+            ofd.Dispose()
+        End Try
     End Sub
 
     Private Sub Rd_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdNormal.CheckedChanged, rdCenter.CheckedChanged, rdStretch.CheckedChanged
