@@ -12,9 +12,9 @@ Public Class ImageSelectEditor
 
 	Public Overloads Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As System.IServiceProvider, ByVal value As Object) As Object
 		Try
-			Dim levelEditorService As IWindowsFormsEditorService = CType(provider.GetService(GetType(System.Windows.Forms.Design.IWindowsFormsEditorService)), IWindowsFormsEditorService)
+			Dim editorService As IWindowsFormsEditorService = CType(provider.GetService(GetType(System.Windows.Forms.Design.IWindowsFormsEditorService)), IWindowsFormsEditorService)
 			Using MyEditor As New frmSelectImageEditor
-				levelEditorService.ShowDialog(MyEditor)
+				editorService.ShowDialog(MyEditor)
 				' False means cancel, no file chosen or a failed load, and the original value is
 				' returned.
 				If MyEditor.IsSelectedNewImage = True Then

@@ -8,7 +8,7 @@ Public Class PictureBoxCaption
 
     Dim _rectImage As New Rectangle
     Dim _BackColorControl As Color
-    Dim _CaptionVisible2 As Boolean
+    Dim _SavedCaptionVisible As Boolean
 
 #Region "Events"
     <Browsable(False), EditorBrowsable(EditorBrowsableState.Advanced)> _
@@ -203,7 +203,7 @@ Public Class PictureBoxCaption
             Caption.Visible = Value
             ' Kept so VisibleControl can restore the caption state when the control is shown
             ' again.
-            _CaptionVisible2 = Value
+            _SavedCaptionVisible = Value
             If Value = True Then
                 ComputePictureHeightByCaptionHeight()
                 picBox.Refresh()
@@ -231,13 +231,13 @@ Public Class PictureBoxCaption
             If Value = True Then
                 Me.picBox.Visible = True
                 ' Restores the caption state saved when the control was hidden.
-                CaptionVisible = _CaptionVisible2
+                CaptionVisible = _SavedCaptionVisible
                 If Not wasVisible Then Me.BackColor = _BackColorControl
             Else
                 Me.picBox.Visible = False
                 ' Saves the caption state and the back colour before hiding, so they can be
                 ' restored later.
-                _CaptionVisible2 = _CaptionVisible
+                _SavedCaptionVisible = _CaptionVisible
                 Me.Caption.Visible = False
                 If wasVisible Then _BackColorControl = Me.BackColor
                 Me.BackColor = _BackColorInvisible
@@ -293,7 +293,7 @@ Public Class PictureBoxCaption
         MyBase.New()
         InitializeComponent()
         _CaptionHeight = Caption.Height
-        _CaptionVisible2 = _CaptionVisible
+        _SavedCaptionVisible = _CaptionVisible
         _BackColorControl = Me.BackColor
     End Sub
 
@@ -425,8 +425,6 @@ Public Class PictureBoxCaption
     ''' square image in a box wider than tall takes the Else branch.
     ''' </summary>
     Private Function GetImageRect(ByVal pe As System.Windows.Forms.PaintEventArgs) As Rectangle
-        Dim x, y As Integer
-
         Dim Ileft As Integer = 0
         Dim Itop As Integer = 0
         Dim Iwidth As Integer = picBox.Width
@@ -441,10 +439,8 @@ Public Class PictureBoxCaption
                     _rectImage.X = Ileft
                     _rectImage.Y = Itop
                 Case ImageSizeModeEnum.CenterImage
-                    x = Ileft
-                    y = CType((Iheight - _rectImage.Height) / 2, Integer)
-                    _rectImage.X = x
-                    _rectImage.Y = y
+                    _rectImage.X = Ileft
+                    _rectImage.Y = CType((Iheight - _rectImage.Height) / 2, Integer)
                 Case ImageSizeModeEnum.StretchImage
                     _rectImage.X = Ileft
                     _rectImage.Y = Itop
@@ -462,10 +458,8 @@ Public Class PictureBoxCaption
                     _rectImage.X = Ileft
                     _rectImage.Y = Itop
                 Case ImageSizeModeEnum.CenterImage
-                    x = CType((Iwidth - _rectImage.Width) / 2, Integer)
-                    y = Itop
-                    _rectImage.X = x
-                    _rectImage.Y = y
+                    _rectImage.X = CType((Iwidth - _rectImage.Width) / 2, Integer)
+                    _rectImage.Y = Itop
                 Case ImageSizeModeEnum.StretchImage
                     _rectImage.X = Ileft
                     _rectImage.Y = Itop
