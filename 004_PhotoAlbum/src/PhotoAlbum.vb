@@ -17,7 +17,7 @@ Public Class PhotoAlbum
     ''' and one line holding only it after each photo. LoadPhotos adds a photo only when it reads
     ''' that exact line.
     ''' </summary>
-    Const EmptyLineString As String = "'"
+    Const SeparatorLineString As String = "'"
 
 	' Public Enums ***************************************************************
     Public Enum ImageSizeModeEnum
@@ -202,7 +202,7 @@ Public Class PhotoAlbum
 			Dim myNbrOfPages As Integer
 			Dim PhotoNbr As Integer
 			Dim PhotosPerPage As Integer
-			Dim NbrOfPhotosOnLastRow As Integer
+			Dim NbrOfAllPhotos As Integer
 
 			myNbrOfPages = NbrOfPages
 			If PageNbr <= 0 Or PageNbr > myNbrOfPages Then
@@ -213,12 +213,11 @@ Public Class PhotoAlbum
     		PhotosPerPage = _RowsPerPage * _ColumnsPerPage
 
 			PhotoNbr = (PageNbr - 1 ) * PhotosPerPage
-			' Despite its name, this holds the number of photos in the whole album.
-			NbrOfPhotosOnLastRow = NbrOfPhotosInAlbum
+			NbrOfAllPhotos = NbrOfPhotosInAlbum
 			' A page is full unless it reaches past the end of the album. With 13 photos and 6 per
 			' page, page 3 starts at index 12; 12 + 6 = 18 is not below 13, so the count is 6 -
 			' (18 - 13) = 1. For an empty album, page 1 gives 0.
-			NbrOfPhotosInPage = IIf( (PhotoNbr + PhotosPerPage) < NbrOfPhotosOnLastRow, PhotosPerPage, (PhotosPerPage - (PhotoNbr + PhotosPerPage - NbrOfPhotosOnLastRow)) )
+			NbrOfPhotosInPage = IIf( (PhotoNbr + PhotosPerPage) < NbrOfAllPhotos, PhotosPerPage, (PhotosPerPage - (PhotoNbr + PhotosPerPage - NbrOfAllPhotos)) )
 		End Get
 	End Property
 
@@ -421,15 +420,11 @@ Public Class PhotoAlbum
 			Return _InfoPageFont
 		End Get
 		Set(ByVal Value As Font)
-			Dim myFont As Font
-
 			If _InfoPageFont.Equals(Value) Then Exit Property
-			myFont = Value
 			' One new Font is built from the given one for the property and another for the label,
 			' so the control never holds the caller's instance.
-			_InfoPageFont = New Font(myFont.FontFamily, myFont.Size, myFont.Style)
-			LblSelisInfo.Font = New Font(myFont.FontFamily, myFont.Size, myFont.Style)
-			myFont = Nothing
+			_InfoPageFont = New Font(Value.FontFamily, Value.Size, Value.Style)
+			LblSelisInfo.Font = New Font(Value.FontFamily, Value.Size, Value.Style)
 		End Set
 	End Property
 
@@ -514,12 +509,10 @@ Public Class PhotoAlbum
 		Dim myNbrOfPages As Integer
 		Dim PhotoNbr As Integer
 		Dim PhotosPerPage As Integer
-		Dim NbrOfPhotosOnLastRow As Integer
+		Dim NbrOfAllPhotos As Integer
 		Dim myControl As Control
 		Dim picbox As PictureBoxCaption.PictureBoxCaption
 		Dim tempPhoto As PhotoItem
-		Dim NbrOfPhotosInPage As Integer
-		Dim pos As Integer = -1
 
 		myNbrOfPages = NbrOfPages()
 		' An out-of-range page number changes nothing, not even the stored current page.
@@ -527,7 +520,7 @@ Public Class PhotoAlbum
 
 		PhotosPerPage = _RowsPerPage * _ColumnsPerPage
 		PhotoNbr = (CurrentPage - 1 ) * PhotosPerPage
-		NbrOfPhotosOnLastRow = NbrOfPhotosInAlbum
+		NbrOfAllPhotos = NbrOfPhotosInAlbum
 
 		' The page number is stored before the boxes are filled, because GetPhoto uses it to map a
 		' box back to its photo.
@@ -538,12 +531,11 @@ Public Class PhotoAlbum
 			' Boxes are filled in panel order, which CalculatePictureBoxes builds row by row, left
 			' to right. Box k shows photo (page - 1) * PhotosPerPage + k.
 			For Each myControl In PanelPicBoxes.Controls
-				picbox = New PictureBoxCaption.PictureBoxCaption
 				' Every control in the panel is a PictureBoxCaption, since CalculatePictureBoxes
 				' adds nothing else.
 				picbox = myControl
 
-				If PhotoNbr < NbrOfPhotosOnLastRow Then
+				If PhotoNbr < NbrOfAllPhotos Then
 					tempPhoto = New PhotoItem(Photos(PhotoNbr))
 					With picbox
 						Try
@@ -596,8 +588,7 @@ Public Class PhotoAlbum
 				Exit For
 			Next
 		Catch
-			Dim tempsize As New Size(0, 0)
-			Mysize = tempsize
+			Mysize = New Size(0, 0)
 		End Try
 
 		GetPictureBoxCaptionSize = Mysize
@@ -613,8 +604,8 @@ Public Class PhotoAlbum
 			Return False
 		End If
 
-		Dim openFileDialog1 As SaveFileDialog = New SaveFileDialog
-        With openFileDialog1
+		Dim saveDialog As SaveFileDialog = New SaveFileDialog
+        With saveDialog
     		.InitialDirectory = System.Environment.CurrentDirectory
     		.Filter = "Album file (*.alb)|*.alb"
     		.CheckPathExists = True
@@ -631,8 +622,8 @@ Public Class PhotoAlbum
 					strFileAlbum = .FileName.Trim
 					Using swriter As New IO.StreamWriter(strFileAlbum)
 					With swriter
-						.WriteLine(EmptyLineString & "Μην πειράξετε τις γραμμές με τον χαρακτήρα " & EmptyLineString)
-						.WriteLine(EmptyLineString & "----------------------------------------------")
+						.WriteLine(SeparatorLineString & "Μην πειράξετε τις γραμμές με τον χαρακτήρα " & SeparatorLineString)
+						.WriteLine(SeparatorLineString & "----------------------------------------------")
 
 						' Each photo takes four lines: ImagePath, Caption and ToolTip as
 						' Key=value, then the separator line. A value must stay on one line,
@@ -642,7 +633,7 @@ Public Class PhotoAlbum
 							.WriteLine("ImagePath=" & Photos(i).ImagePath)
 							.WriteLine("Caption=" & Photos(i).Caption)
 							.WriteLine("ToolTip=" & Photos(i).ToolTip)
-							.WriteLine(EmptyLineString)
+							.WriteLine(SeparatorLineString)
 						Next
 						' The writer is closed before the message, so the file is complete when
 						' the user sees it.
@@ -653,13 +644,13 @@ Public Class PhotoAlbum
 
         		Catch ex As Exception
         			MsgBox("Δεν μπορώ να αποθηκεύσω το album.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Αποθήκευση album")
-        			openFileDialog1.Dispose()
+        			saveDialog.Dispose()
         			Return False
         		Finally
         			System.Windows.Forms.Cursor.Current = Cursors.Default
         		End Try
 	    	End If
-	        openFileDialog1.Dispose()
+	        saveDialog.Dispose()
         End With
 
 		' Also reached when the dialog is cancelled or the chosen name is blank, so True does not
@@ -724,12 +715,11 @@ Public Class PhotoAlbum
 							tempPhoto.ToolTip = strValue
 						End If
 					End Select
-				ElseIf line = EmptyLineString Then
+				ElseIf line = SeparatorLineString Then
 					' A line that is exactly the separator commits the fields read so far as one
 					' photo. The two header lines start with the separator but are longer and have
 					' no '=', so they match neither branch and are skipped.
 					Photos.Add(tempPhoto)
-					tempPhoto = Nothing
 					tempPhoto = New PhotoItem
 				End If
 
@@ -793,7 +783,6 @@ Public Class PhotoAlbum
 		For Each myControl In PanelPicBoxes.Controls
 			picBox = myControl
 			FormatPictureBox(picBox)
-			myControl = picBox
 		Next
 	End Sub
 

@@ -37,7 +37,7 @@ Public Class PhotoCollection
     Default Public Property item(ByVal Caption As String) As _
                                                PhotoItem
         Get
-            Dim Pos As Object = Find(Caption)
+            Dim Pos As Integer = Find(Caption)
             If Pos >= 0 Then
                 Return Me.item(Pos)
             End If
@@ -45,7 +45,7 @@ Public Class PhotoCollection
             Return Nothing
         End Get
         Set(ByVal Value As PhotoItem)
-            Dim Pos As Object = Find(Caption)
+            Dim Pos As Integer = Find(Caption)
             If Pos >= 0 Then
                 Me.item(Pos) = Value
             End If
@@ -59,7 +59,7 @@ Public Class PhotoCollection
     Public Function Find(ByVal Caption As String) As Integer
         Dim index As Integer = 0
         Dim found As Boolean = False
-        Dim photo As New PhotoItem
+        Dim photo As PhotoItem
         Try
             Do While index <= Count - 1 And Not found
                 photo = item(index)
@@ -72,7 +72,6 @@ Public Class PhotoCollection
         Catch
             index = -1
         End Try
-        photo = Nothing
         If found Then
             Return index
         End If
@@ -125,7 +124,6 @@ Public Class PhotoCollection
             Dim temp As New PhotoItem(Me.item(pos2))
             item(pos2) = item(pos1)
             item(pos1) = temp
-            temp = Nothing
             Return True
         Catch
             Return False
