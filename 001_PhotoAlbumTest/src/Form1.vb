@@ -86,7 +86,6 @@ DeleteAgain:
                 GoTo DeleteAgain
             End If
 
-            itemPhoto = New PhotoItem
             ' The number typed is 1-based, so entering 3 removes Photos.Item(2).
             itemPhoto = PhotoAlbum1.Photos.Item(i - 1)
 
