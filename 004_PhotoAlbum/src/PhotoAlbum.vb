@@ -604,7 +604,7 @@ Public Class PhotoAlbum
 			Return False
 		End If
 
-		Dim saveDialog As SaveFileDialog = New SaveFileDialog
+		Using saveDialog As New SaveFileDialog
         With saveDialog
     		.InitialDirectory = System.Environment.CurrentDirectory
     		.Filter = "Album file (*.alb)|*.alb"
@@ -644,14 +644,13 @@ Public Class PhotoAlbum
 
         		Catch ex As Exception
         			MsgBox("Δεν μπορώ να αποθηκεύσω το album.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Αποθήκευση album")
-        			saveDialog.Dispose()
         			Return False
         		Finally
         			System.Windows.Forms.Cursor.Current = Cursors.Default
         		End Try
 	    	End If
-	        saveDialog.Dispose()
         End With
+		End Using
 
 		' Also reached when the dialog is cancelled or the chosen name is blank, so True does not
 		' mean a file was written.
